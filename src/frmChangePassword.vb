@@ -1,7 +1,7 @@
 Public Class frmChangePassword
     Dim archivoIni As New IniFile(GlobalesVariables.GIniFile)
 
-    Dim clavePrivada As String = "<ENCRYPTION_KEY>"
+    Dim clavePrivada As String = "PRIVATE_KEY_PLACEHOLDER"
 
     Private wrapper As New Simple3Des(clavePrivada)
 
