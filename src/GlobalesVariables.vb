@@ -87,7 +87,7 @@ Module GlobalesVariables
     End Function
 
     Function ExecutablePath() As String
-        Return (System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.CodeBase) & "\").Substring(6)
+        Return System.IO.Path.GetDirectoryName(New Uri(Reflection.Assembly.GetExecutingAssembly.CodeBase).LocalPath) & "\"
     End Function
 
     Sub CargarGlobales()

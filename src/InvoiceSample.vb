@@ -48,7 +48,7 @@ Public Class InvoiceSample
 
     Public Sub SaveToFile()
         ' The document must be rendered before renderer.PdfDocument holds anything to save.
-        Dim renderer As MigraDoc.Rendering.PdfDocumentRenderer = New MigraDoc.Rendering.PdfDocumentRenderer(True, PdfSharp.Pdf.PdfFontEmbedding.Default)
+        Dim renderer As MigraDoc.Rendering.PdfDocumentRenderer = New MigraDoc.Rendering.PdfDocumentRenderer()
         renderer.Document = Me._PdfDocument
         renderer.RenderDocument()
         Dim ordersFolder As String = System.IO.Path.GetFullPath(ExecutablePath() & "\Orders\")

@@ -60,7 +60,7 @@ Public Class Presupuesto
 
 
         ' ExecutablePath 
-        Dim renderer As New PdfDocumentRenderer(True, PdfSharp.Pdf.PdfFontEmbedding.Default)
+        Dim renderer As New PdfDocumentRenderer()
         renderer.Document = _PdfDocument
         ' The layout has to be rendered before the PDF can be saved.
         renderer.RenderDocument()
