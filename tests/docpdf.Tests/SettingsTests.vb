@@ -24,6 +24,26 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub OneSaveButtonWritesTheFieldsOfEveryTabAndSetsTheGlobals()
+        Using form As New frmMain
+            form.Show()
+            form.tcFuncionalidades.SelectedTab = form.tpConfigComplementos
+            form.tbMargenMuebles.Text = "12"
+            form.tbIVA.Text = "10"
+            form.tbDescuentoPlanificacion.Text = "30"
+            form.bGuardarConfigComplementos.PerformClick()
+        End Using
+        Dim settings As New IniFile(Ini)
+        Assert.Equal("12", settings.Read("MargenMuebles", "DocPdfConfig"))
+        Assert.Equal("10", settings.Read("IVA", "DocPdfConfig"))
+        Assert.Equal("30", settings.Read("DescuentoPlanificacion", "DocPdfConfig"))
+        Assert.Equal(12.0, GMargenMuebles)
+        Assert.Equal(10.0, GIVA)
+        Assert.Equal(0.3, GDescuentoPlanificacion)
+        Assert.Equal({"Operación correcta"}, Messages)
+    End Sub
+
+    <Fact>
     Public Sub LogoNoticeTickedIsNotShownAgain()
         Using dialog As New frmLogoDialog
             dialog.Show()
