@@ -1,14 +1,20 @@
-Imports System.Reflection
-
 Public Class PasswordTests
     Inherits FormTest
 
     <Fact>
     Public Sub PasswordFromTheDialogUnlocksBothSettingsTabs()
+        ' No password is stored yet, so the old one is empty; two new ones that differ store nothing.
         Using dialog As New frmChangePassword
-            Dim wrapper = CType(GetType(frmChangePassword).GetField("wrapper", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Simple3Des)
-            Call New IniFile(GIniFile).Write("ClaveIni", wrapper.EncryptData("s3creto"), "DocPdfInternal")
+            dialog.Show()
+            dialog.tbNueva.Text = "s3creto"
+            dialog.tbNueva2.Text = "s3cretO"
+            dialog.btnChangePass.PerformClick()
+            Assert.Equal("", New IniFile(Ini).Read("ClaveIni", "DocPdfInternal"))
+            dialog.tbNueva2.Text = "s3creto"
+            dialog.btnChangePass.PerformClick()
         End Using
+        ' One box for the two that differ, one for the change.
+        Assert.Equal(2, Messages.Count)
         Using form As New frmMain
             form.Show()
             form.tcFuncionalidades.SelectedTab = form.tpConfigPresupuesto
@@ -23,7 +29,6 @@ Public Class PasswordTests
             Assert.False(form.gbAccessPedido.Visible)
             Assert.True(form.gbConfigPedido.Visible)
         End Using
-        Assert.Empty(Messages)
     End Sub
 
     <Fact>
