@@ -831,9 +831,9 @@ Public Class InvoiceSample
                 textDescription = ""
 
                 Dim IItemNav As Xml.XPath.XPathNodeIterator
-                ' Children are selected by Reference over the whole accessories heading. If items
-                ' share a reference, their children are mixed together.
-                IItemNav = XMLDoc.Navigator.Select("/Scene/Headings/Heading[@TopicCode='6']/Items/Item[@Reference='" & reference & "']/*")
+                ' Only this accessory's own children are read, even where another accessory shares
+                ' its reference.
+                IItemNav = ItemNav.Select("*")
 
 
 

@@ -842,9 +842,9 @@ Public Class Presupuesto
 
                 Dim ldescripcion As String = xmlDocument.GetValue(items, "Description")
                 Dim p_opc1 As XPathNodeIterator
-                ' Colours are looked up by Reference, not by ItemId. If two accessories share a
-                ' Reference, each one lists the type 50 colours of both.
-                p_opc1 = xmlDocument.Navigator.Select("/Scene/Headings/Heading[@TopicCode='6']/Items/Item[@Reference='" & lreference & "']/*")
+                ' Only this accessory's own children give its type 50 colours, even where another
+                ' accessory shares its Reference.
+                p_opc1 = items.Select("*")
 
                 Dim item_excep As XPathNavigator = Nothing
                 While p_opc1.MoveNext

@@ -66,6 +66,16 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
+    Public Sub AccessoryListsOnlyItsOwnColour()
+        ' CUB30 of S1 shares its reference with an accessory of S2 in another colour.
+        Dim scene As String = WriteScene("A1", 460, 300)
+        Dim quoteItems = TableRows(New Presupuesto(scene).CreateDocument(), 1)
+        Dim orderItems = TableRows(New InvoiceSample(scene).CreateDocument(), 1)
+        Assert.Equal("Cubo" & vbLf & "Color: A50 Inox", RowOf(quoteItems, 2, "CUB30")(6))
+        Assert.Equal("Cubo" & vbLf & "Color: A50 Inox", RowOf(orderItems, 2, "CUB30")(6))
+    End Sub
+
+    <Fact>
     Public Sub SubItemsAreRowsOfTheirArticleAndCountInTheFurnitureTotal()
         SetSettings(25, 0, 0, 0, 0, "")
         Dim quoteItems = TableRows(New Presupuesto(WriteScene("S1", 460, 300)).CreateDocument(), 1)

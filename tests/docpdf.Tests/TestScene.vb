@@ -24,8 +24,11 @@ Module TestScene
         "<Item Reference='AL40' Code='1002'><ItemId>2</ItemId><SupplierId>S1</SupplierId><Quantity>1</Quantity><PurchasePrice>{2}</PurchasePrice><SubItems/></Item>" &
         "<Item Reference='XX90' Code='9001'><ItemId>3</ItemId><SupplierId>S2</SupplierId><Quantity>1</Quantity><PurchasePrice>999</PurchasePrice><SubItems/></Item>" &
         "</Items></Heading><Heading TopicCode='6'><Items>" &
-        "<Item Reference='CUB30' Code='3001'><SupplierId>S1</SupplierId><Quantity>2</Quantity><PurchasePrice>50</PurchasePrice></Item>" &
+        "<Item Reference='CUB30' Code='3001'><SupplierId>S1</SupplierId><Description>Cubo</Description><Quantity>2</Quantity><PurchasePrice>50</PurchasePrice>" &
+        "<Option Type='50'><Code>A50</Code><Name>Inox</Name></Option></Item>" &
         "<Item Reference='CUB40' Code='3002'><SupplierId>S2</SupplierId><Quantity>1</Quantity><PurchasePrice>70</PurchasePrice></Item>" &
+        "<Item Reference='CUB30' Code='3003'><SupplierId>S2</SupplierId><Description>Cubo</Description><Quantity>1</Quantity><PurchasePrice>40</PurchasePrice>" &
+        "<Option Type='50'><Code>A60</Code><Name>Negro</Name></Option></Item>" &
         "</Items></Heading><Heading TopicCode='3'><Items>" &
         "<Item Reference='HR600' Code='4001'><SupplierId>S1</SupplierId><Quantity>1</Quantity><PurchasePrice>{3}</PurchasePrice></Item>" &
         "</Items></Heading></Headings></Scene>"
