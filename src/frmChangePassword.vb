@@ -20,7 +20,7 @@ Public Class frmChangePassword
         Dim newPass As String = tbNueva.Text
         Dim newPass2 As String = tbNueva2.Text
         Dim correctPass As Boolean = oldPass.CompareTo(claveInicialDesencriptada) = 0
-        If correctPass Or oldPass.CompareTo(GlobalesVariables.MASTER_KEY) = 0 Then
+        If correctPass Then
             If newPass = "" Or newPass2 = "" Then
                 MessageBox.Show("La CONTRASEÑA no puede ser vacía.")
                 Return

@@ -206,7 +206,7 @@ Public Class frmMain
             MessageBox.Show("El campo CONTRASEÑA se encuentra vacío")
             Exit Sub
         End If
-        If tbPasswordPre.Text.CompareTo(claveInicialDesencriptada) = 0 Or tbPasswordPre.Text.CompareTo("MASTER_PASSWORD_PLACEHOLDER") = 0 Then
+        If tbPasswordPre.Text.CompareTo(claveInicialDesencriptada) = 0 Then
             ' gbAccessPresupuesto is docked over the settings inside gbConfigPresupuesto, so
             ' hiding it reveals them. The order tab has its own separate check.
             gbAccessPresupuesto.Visible = False
@@ -223,7 +223,7 @@ Public Class frmMain
             MessageBox.Show("El campo CONTRASEÑA se encuentra vacío")
             Exit Sub
         End If
-        If tbPasswordPed.Text.CompareTo(claveInicialDesencriptada) = 0 Or tbPasswordPed.Text.CompareTo("MASTER_PASSWORD_PLACEHOLDER") = 0 Then
+        If tbPasswordPed.Text.CompareTo(claveInicialDesencriptada) = 0 Then
             gbAccessPedido.Visible = False
             gbConfigPedido.Visible = True
         Else
