@@ -163,15 +163,16 @@ Public Class frmMain
                 existParFileName = True
             End If
             ' Computed before any file changes. The default logopdf.jpg and a file that already
-            ' has the chosen name are never removed.
-            Dim deleteActualFile As Boolean = fileFromIni <> "logopdf.jpg" And ofd.FileName <> ExecutablePath() & parFileName And fileFromIni <> parFileName
+            ' has the chosen name are never removed. The full path compares the chosen file with
+            ' its place in the executable folder whatever separator ExecutablePath() ends with.
+            Dim deleteActualFile As Boolean = fileFromIni <> "logopdf.jpg" And ofd.FileName <> Path.GetFullPath(ExecutablePath() & parFileName) And fileFromIni <> parFileName
             If overwrite Then
-                If existParFileName Then
+                If existParFileName And ofd.FileName <> Path.GetFullPath(ExecutablePath() & parFileName) Then
                     ' File.Copy without the overwrite flag throws if the destination exists, so
-                    ' the old file is removed first.
+                    ' the old file is removed first, unless it is the chosen file itself.
                     File.Delete(ExecutablePath() & parFileName)
                 End If
-                If ofd.FileName <> ExecutablePath() & parFileName Then
+                If ofd.FileName <> Path.GetFullPath(ExecutablePath() & parFileName) Then
                     File.Copy(ofd.FileName, ExecutablePath() & parFileName)
                 End If
             End If

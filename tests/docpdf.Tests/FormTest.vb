@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Base of the tests that open the program's forms. Each runs on its own copy of the shipped
-''' settings file, set as GIniFile, and a message box that a form opens is closed and its title kept
-''' in Messages rather than left waiting for a click.
+''' settings file, set as GIniFile. A message box that a form opens is answered OK and its title kept
+''' in Messages rather than left waiting for a click, and an open-file dialog is answered with
+''' ChosenFile.
 ''' </summary>
 Public MustInherit Class FormTest
     Implements IDisposable
@@ -9,6 +10,7 @@ Public MustInherit Class FormTest
     Private ReadOnly _ShippedIni As String = GIniFile
     Protected ReadOnly Ini As String = Path.GetTempFileName()
     Protected ReadOnly Messages As New List(Of String)
+    Protected ChosenFile As String
     Private ReadOnly _Closer As New Timer With {.Interval = 200}
 
     Protected Sub New()
@@ -21,7 +23,11 @@ Public MustInherit Class FormTest
     Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Messages.Add(box.Text)
-            box.Close()
+            box.DialogResult = DialogResult.OK
+        Next
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "DialogForm").ToList()
+            dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ChosenFile
+            dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
         Next
     End Sub
 

@@ -56,6 +56,27 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub LogoChosenBesideTheProgramIsKeptWhenItsOverwriteIsConfirmed()
+        Dim settings As New IniFile(Ini)
+        settings.Write("MostrarMensajeLogo", "No", "DocPdfInternal")
+        ChosenFile = Path.GetFullPath(ExecutablePath() & "logoprueba.jpg")
+        File.Copy(ExecutablePath() & "logopdf.jpg", ChosenFile, True)
+        Try
+            Using form As New frmMain
+                form.Show()
+                form.btnCambiarLogo.PerformClick()
+            End Using
+            Assert.Equal({"¡¡Atención!!"}, Messages)
+            Assert.True(File.Exists(ChosenFile))
+            Assert.Equal("logoprueba.jpg", settings.Read("FileLogo", "DocPdfInternal"))
+            Assert.Equal(ExecutablePath() & "logoprueba.jpg", GImagenLogo)
+        Finally
+            File.Delete(ChosenFile)
+            GImagenLogo = ExecutablePath() & "logopdf.jpg"
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ReadGivesEmptyWhereMissingAndWriteKeepsTheOtherLines()
         Dim settings As New IniFile(Ini)
         File.Delete(Ini)
