@@ -420,8 +420,9 @@ Public Class InvoiceSample
 
         Dim DetailsNodeIterator As Xml.XPath.XPathNodeIterator
         ' Only details of the heading whose Name equals the model name are read. When a type
-        ' appears twice, the later node wins.
-        DetailsNodeIterator = XMLDoc.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0' and @Name='" & modelName & "']/Detail")
+        ' appears twice, the later node wins. The query compares with the Model node's own Name,
+        ' so a quote in it cannot break the query.
+        DetailsNodeIterator = XMLDoc.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0' and @Name=(/Scene/Headings/Heading/Model)[1]/@Name]/Detail")
 
         Dim MDetailNav As Xml.XPath.XPathNavigator
         MDetailNav = Nothing

@@ -557,8 +557,9 @@ Public Class Presupuesto
 
         ' This loop reads only the heading whose Name equals the scene model. Type 5 is skipped
         ' because the loop above already reads it. A later detail of the same type overwrites an
-        ' earlier one. The c24/c25 here are separate from lc24/lc25.
-        nodeset = xmlDocument.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0' and @Name='" & lname_model & "']/Detail")
+        ' earlier one. The c24/c25 here are separate from lc24/lc25. The query compares with
+        ' pheading's own Name, so a quote in it cannot break the query.
+        nodeset = xmlDocument.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0' and @Name=(/Scene/Headings/Heading/Model)[1]/@Name]/Detail")
 
         While nodeset.MoveNext
             pitem = nodeset.Current
