@@ -75,7 +75,7 @@ Public Class frmMain
             iniFile.Write("DescuentoNeto", tbDescuentoNeto.Text, "DocPdfConfig")
             iniFile.Write("Modelos", tbModelosDescuento.Text, "DocPdfConfig")
             AGlobales()
-            MessageBox.Show("Datos de configuración guardados correctamente", "Operación correcta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Datos de configuración guardados correctamente", "Operación correcta", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             ' The third MsgBox argument is the title, so the exception text appears in the title
             ' bar.
