@@ -190,11 +190,12 @@ Public Class frmMain
         ' If the file is missing, pbLogo and GImagenLogo keep their previous values.
         If File.Exists(ExecutablePath() & fileFromIni) Then
             ' Image.FromFile would lock the file until the image is disposed, and
-            ' btnCambiarLogo_Click deletes logo files.
-            Dim fs As New System.IO.FileStream(ExecutablePath() & fileFromIni, FileMode.Open, FileAccess.Read)
-            pbLogo.Image = System.Drawing.Image.FromStream(fs)
-            GImagenLogo = ExecutablePath() & fileFromIni
-            fs.Close()
+            ' btnCambiarLogo_Click deletes logo files. An image needs its stream for as long as it
+            ' lives, so pbLogo gets a copy and the stream is closed even when the file is no image.
+            Using fs As New System.IO.FileStream(ExecutablePath() & fileFromIni, FileMode.Open, FileAccess.Read), logo As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                pbLogo.Image = New System.Drawing.Bitmap(logo)
+                GImagenLogo = ExecutablePath() & fileFromIni
+            End Using
         End If
     End Sub
 
