@@ -16,11 +16,11 @@ Public MustInherit Class FormTest
     Protected Sub New()
         File.Copy(_ShippedIni, Ini, True)
         GIniFile = Ini
-        AddHandler _Closer.Tick, AddressOf CloseMessageBoxes
+        AddHandler _Closer.Tick, AddressOf AnswerDialogs
         _Closer.Start()
     End Sub
 
-    Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Messages.Add(box.Text)
             box.DialogResult = DialogResult.OK
