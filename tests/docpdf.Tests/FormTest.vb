@@ -11,6 +11,7 @@ Public MustInherit Class FormTest
     Protected ReadOnly Ini As String = Path.GetTempFileName()
     Protected ReadOnly Messages As New List(Of String)
     Protected ChosenFile As String
+    Private _SeenDialog As Form
     Private ReadOnly _Closer As New Timer With {.Interval = 200}
 
     Protected Sub New()
@@ -26,8 +27,13 @@ Public MustInherit Class FormTest
             box.DialogResult = DialogResult.OK
         Next
         For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "DialogForm").ToList()
-            dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ChosenFile
-            dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+            ' Mono's dialog hangs when it is closed while it still makes thumbnails of the pictures
+            ' it lists, so it is answered one tick after it is first seen.
+            If dialog Is _SeenDialog Then
+                dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ChosenFile
+                dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+            End If
+            _SeenDialog = dialog
         Next
     End Sub
 
