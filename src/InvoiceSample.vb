@@ -610,8 +610,8 @@ Public Class InvoiceSample
         Dim ItemNav As Xml.XPath.XPathNavigator
 
         'Datos de Items
-        Dim Purchase_price As Double = 0.0
         Dim itemd_cant As Double = 0.0
+        Dim Purchase_price As Double = 0.0
         Dim table_id As Double = 0.0
         Dim ItemId As String
         Dim textDescription As String
@@ -698,8 +698,8 @@ Public Class InvoiceSample
 
                 '===========================================================================
                 'Calculo Neto y Bruto por Articulo
-                Purchase_price = XMLDoc.GetValueAsDouble(ItemNav, "Quantity")
-                itemd_cant = XMLDoc.GetValueAsDouble(ItemNav, "PurchasePrice")
+                itemd_cant = XMLDoc.GetValueAsDouble(ItemNav, "Quantity")
+                Purchase_price = XMLDoc.GetValueAsDouble(ItemNav, "PurchasePrice")
                 table_id = 0.0  'No se sabe
 
                 'Punto
@@ -717,7 +717,7 @@ Public Class InvoiceSample
 
                 'Cells(x) cantidad
                 RowDetail.Cells(1).Format.Alignment = ParagraphAlignment.Left
-                RowDetail.Cells(1).AddParagraph(Purchase_price)
+                RowDetail.Cells(1).AddParagraph(itemd_cant)
 
                 'Cells(x) refer  
                 RowDetail.Cells(2).Format.Alignment = ParagraphAlignment.Left
@@ -747,7 +747,7 @@ Public Class InvoiceSample
                 Dim total_bruto_item As Double
                 ' This gross amount goes in column 8 and nothing is written in column 9 for an
                 ' article.
-                total_bruto_item = itemd_cant * Purchase_price
+                total_bruto_item = Purchase_price * itemd_cant
                 RowDetail.Cells(8).Format.Alignment = ParagraphAlignment.Right
                 RowDetail.Cells(8).AddParagraph(total_bruto_item.ToString("0.00"))
 
@@ -862,9 +862,9 @@ Public Class InvoiceSample
                 '===========================================================================
 
                 'Calculo Neto y Bruto por Articulo
-                Dim Purchase_price_bo As Double
-                Purchase_price_bo = XMLDoc.GetValueAsDouble(ItemNav, "Quantity")
-                itemd_cant = XMLDoc.GetValueAsDouble(ItemNav, "PurchasePrice")
+                Dim itemd_cant_acc As Double
+                itemd_cant_acc = XMLDoc.GetValueAsDouble(ItemNav, "Quantity")
+                Purchase_price = XMLDoc.GetValueAsDouble(ItemNav, "PurchasePrice")
                 'Punto
                 Dim tdpA As String
                 tdpA = XMLDoc.GetValue(ItemNav, "Dx")
@@ -895,7 +895,7 @@ Public Class InvoiceSample
 
                 '+ Cells(x) cantidad 
                 RowDetail.Cells(1).Format.Alignment = ParagraphAlignment.Left
-                RowDetail.Cells(1).AddParagraph(Purchase_price_bo)
+                RowDetail.Cells(1).AddParagraph(itemd_cant_acc)
 
                 '+ Cells(x) refer  
                 RowDetail.Cells(2).Format.Alignment = ParagraphAlignment.Left
@@ -921,7 +921,7 @@ Public Class InvoiceSample
 
                 'Cells(x) bruto 
                 Dim total_bruto_item As Double
-                total_bruto_item = Purchase_price_bo * itemd_cant
+                total_bruto_item = itemd_cant_acc * Purchase_price
 
                 'Cells(x) bruto 
                 RowDetail.Cells(9).Format.Alignment = ParagraphAlignment.Right
