@@ -810,13 +810,13 @@ Public Class InvoiceSample
         'Begin Foreach per aceesorios
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-        Dim BodasNodeIterator As Xml.XPath.XPathNodeIterator
-        BodasNodeIterator = XMLDoc.Navigator.Select("/Scene/Headings/Heading[@TopicCode='6']/Items/*")
+        Dim AccNodeIterator As Xml.XPath.XPathNodeIterator
+        AccNodeIterator = XMLDoc.Navigator.Select("/Scene/Headings/Heading[@TopicCode='6']/Items/*")
 
-        Dim bano As Boolean = False
+        Dim existAcc As Boolean = False
         Dim jAc As Integer = 0
-        While BodasNodeIterator.MoveNext()
-            ItemNav = BodasNodeIterator.Current
+        While AccNodeIterator.MoveNext()
+            ItemNav = AccNodeIterator.Current
 
             'Filtrar por proveedor
             Dim SupplierId As String
@@ -826,7 +826,7 @@ Public Class InvoiceSample
 
                 'Variable Item
                 jAc = jAc + 1
-                bano = True
+                existAcc = True
                 Dim reference As String = ItemNav.GetAttribute("Reference", "")
                 Dim code As String = ItemNav.GetAttribute("Code", "")
                 textDescription = ""
@@ -939,7 +939,7 @@ Public Class InvoiceSample
         End While
         'End of foreach per Row for Accesorios
 
-        If bano Then
+        If existAcc Then
             RowDetail = Me._Table.AddRow()
 
             RowDetail.Cells(0).Borders.Visible = False
@@ -953,7 +953,7 @@ Public Class InvoiceSample
 
         End If
 
-        ' End of Bodas
+        ' End of Accesorios
         ''======================================================================================
 
         '''''''''''''''''''''''''''''
