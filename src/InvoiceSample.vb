@@ -389,30 +389,29 @@ Public Class InvoiceSample
         RowObs.Cells(4).AddParagraph(modelPriceColumn)
         '=========================================================================
 
-        Dim ClassicDetailsNodeIterator As Xml.XPath.XPathNodeIterator
-        ClassicDetailsNodeIterator = XMLDoc.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0']/Detail[@Type='5']")
+        Dim PerfDetailsNodeIterator As Xml.XPath.XPathNodeIterator
+        PerfDetailsNodeIterator = XMLDoc.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0']/Detail[@Type='5']")
 
-        Dim ClassicDetailNav As Xml.XPath.XPathNavigator
-        ClassicDetailNav = Nothing
-        Dim iClassicDetailNav As Integer = 0
-        Dim perfPuerta, perfCajon, perfTirador As String
-        perfPuerta = ""
-        perfCajon = ""
-        perfTirador = ""
-        ' The first type-5 detail gives the drilling name. Each later one overwrites perfCajon and
-        ' perfTirador, so the last one is what the "Tirador" row shows.
-        While ClassicDetailsNodeIterator.MoveNext()
-            ClassicDetailNav = ClassicDetailsNodeIterator.Current
-            If iClassicDetailNav = 0 Then
-                Dim perfPuertatypes = XMLDoc.GetValue(ClassicDetailNav, "Code")
-                perfPuerta = XMLDoc.GetValue(ClassicDetailNav, "Name")
+        Dim PerfDetailNav As Xml.XPath.XPathNavigator
+        PerfDetailNav = Nothing
+        Dim iPerfDetailNav As Integer = 0
+        Dim perforacion, tirador, tiradorName As String
+        perforacion = ""
+        tirador = ""
+        tiradorName = ""
+        ' The first type-5 detail gives the drilling name. Each later one overwrites tirador and
+        ' tiradorName, so the last one is what the "Tirador" row shows.
+        While PerfDetailsNodeIterator.MoveNext()
+            PerfDetailNav = PerfDetailsNodeIterator.Current
+            If iPerfDetailNav = 0 Then
+                perforacion = XMLDoc.GetValue(PerfDetailNav, "Name")
             Else
-                perfCajon = XMLDoc.GetValue(ClassicDetailNav, "Code")
-                perfTirador = XMLDoc.GetValue(ClassicDetailNav, "Name")
+                tirador = XMLDoc.GetValue(PerfDetailNav, "Code")
+                tiradorName = XMLDoc.GetValue(PerfDetailNav, "Name")
             End If
 
 
-            iClassicDetailNav = iClassicDetailNav + 1
+            iPerfDetailNav = iPerfDetailNav + 1
         End While
 
 
@@ -427,22 +426,22 @@ Public Class InvoiceSample
         Dim MDetailNav As Xml.XPath.XPathNavigator
         MDetailNav = Nothing
 
-        Dim difColor, difColorName, difColorCarc, difColorCarcName, cristal, cristalName, difColorZoc, difColorLinea, difColorLineaName, estImp, estImpName, pulManillas, pulManillasName, estTelescopica, estTelescopicaName, tapaluz, tapaluzName, casco, cascoName As String
-        difColor = ""
-        difColorName = ""
-        difColorCarc = ""
-        difColorCarcName = ""
+        Dim frente, frenteName, carcasa, carcasaName, cristal, cristalName, alturaZocalo, encimera, encimeraName, encimeraCantos, encimeraCantosName, zocalo, zocaloName, cornisa, cornisaName, tapaluz, tapaluzName, casco, cascoName As String
+        frente = ""
+        frenteName = ""
+        carcasa = ""
+        carcasaName = ""
         cristal = ""
         cristalName = ""
-        difColorZoc = ""
-        difColorLinea = ""
-        difColorLineaName = ""
-        estImp = ""
-        estImpName = ""
-        pulManillas = ""
-        pulManillasName = ""
-        estTelescopica = ""
-        estTelescopicaName = ""
+        alturaZocalo = ""
+        encimera = ""
+        encimeraName = ""
+        encimeraCantos = ""
+        encimeraCantosName = ""
+        zocalo = ""
+        zocaloName = ""
+        cornisa = ""
+        cornisaName = ""
         tapaluz = ""
         tapaluzName = ""
         casco = ""
@@ -456,33 +455,31 @@ Public Class InvoiceSample
             dt_types = MDetailNav.GetAttribute("Type", "")
             Select Case dt_types
                 Case "26"
-                    difColor = XMLDoc.GetValue(MDetailNav, "Code")
-                    difColorName = XMLDoc.GetValue(MDetailNav, "Name")
+                    frente = XMLDoc.GetValue(MDetailNav, "Code")
+                    frenteName = XMLDoc.GetValue(MDetailNav, "Name")
                 Case "3"
-                    difColorCarc = XMLDoc.GetValue(MDetailNav, "Code")
-                    difColorCarcName = XMLDoc.GetValue(MDetailNav, "Name")
+                    carcasa = XMLDoc.GetValue(MDetailNav, "Code")
+                    carcasaName = XMLDoc.GetValue(MDetailNav, "Name")
                 Case "30"
                     cristal = XMLDoc.GetValue(MDetailNav, "Code")
                     cristalName = XMLDoc.GetValue(MDetailNav, "Name")
                 ' Type 5 is left alone here because the loop above has already read it.
                 Case "5"
                 Case "7"
-                    Dim codeZoc As String
-                    codeZoc = XMLDoc.GetValue(MDetailNav, "Code")
                     ' For type 7 only the Name is printed, in the "Altura de zócalo" row.
-                    difColorZoc = XMLDoc.GetValue(MDetailNav, "Name")
+                    alturaZocalo = XMLDoc.GetValue(MDetailNav, "Name")
                 Case "8"
-                    difColorLinea = XMLDoc.GetValue(MDetailNav, "Code")
-                    difColorLineaName = XMLDoc.GetValue(MDetailNav, "Name")
+                    encimera = XMLDoc.GetValue(MDetailNav, "Code")
+                    encimeraName = XMLDoc.GetValue(MDetailNav, "Name")
                 Case "9"
-                    estImp = XMLDoc.GetValue(MDetailNav, "Code")
-                    estImpName = XMLDoc.GetValue(MDetailNav, "Name")
+                    encimeraCantos = XMLDoc.GetValue(MDetailNav, "Code")
+                    encimeraCantosName = XMLDoc.GetValue(MDetailNav, "Name")
                 Case "10"
-                    pulManillas = XMLDoc.GetValue(MDetailNav, "Code")
-                    pulManillasName = XMLDoc.GetValue(MDetailNav, "Name")
+                    zocalo = XMLDoc.GetValue(MDetailNav, "Code")
+                    zocaloName = XMLDoc.GetValue(MDetailNav, "Name")
                 Case "11"
-                    estTelescopica = XMLDoc.GetValue(MDetailNav, "Code")
-                    estTelescopicaName = XMLDoc.GetValue(MDetailNav, "Name")
+                    cornisa = XMLDoc.GetValue(MDetailNav, "Code")
+                    cornisaName = XMLDoc.GetValue(MDetailNav, "Name")
 
                 Case "12"
                     tapaluz = XMLDoc.GetValue(MDetailNav, "Code")
@@ -494,28 +491,28 @@ Public Class InvoiceSample
             End Select
         End While
 
-        Dim TypeDiseño As String = "26"
-        Dim TypeMat As String = "3"
-        Dim DNav As Xml.XPath.XPathNavigator
+        Dim TypeFrente As String = "26"
+        Dim TypeCarcasa As String = "3"
+        Dim FrenteNav As Xml.XPath.XPathNavigator
         ' Both lookups take the first matching detail in any heading, not just the model heading.
-        DNav = XMLDoc.SelectItem("/Scene/Headings/Heading/Detail[@Type='" & TypeDiseño & "']")
+        FrenteNav = XMLDoc.SelectItem("/Scene/Headings/Heading/Detail[@Type='" & TypeFrente & "']")
 
-        Dim MatNav As Xml.XPath.XPathNavigator
-        MatNav = XMLDoc.SelectItem("/Scene/Headings/Heading/Detail[@Type='" & TypeMat & "']")
+        Dim CarcasaNav As Xml.XPath.XPathNavigator
+        CarcasaNav = XMLDoc.SelectItem("/Scene/Headings/Heading/Detail[@Type='" & TypeCarcasa & "']")
 
-        Dim colorcarr As String = XMLDoc.GetValue(DNav, "Code")
-        Dim colorenc As String = XMLDoc.GetValue(MatNav, "Code")
+        Dim codigoFrente As String = XMLDoc.GetValue(FrenteNav, "Code")
+        Dim codigoCarcasa As String = XMLDoc.GetValue(CarcasaNav, "Code")
 
         'Colores
         RowObs = Me._TableAcabadosGenerales.AddRow()
 
         RowObs.Cells(0).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(0).AddParagraph("Nº de Frente")
-        RowObs.Cells(1).AddParagraph(difColor + " " + difColorName)
+        RowObs.Cells(1).AddParagraph(frente + " " + frenteName)
         '=========================================================================
         RowObs.Cells(3).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(3).AddParagraph("Altura de zócalo")
-        RowObs.Cells(4).AddParagraph(difColorZoc)
+        RowObs.Cells(4).AddParagraph(alturaZocalo)
 
         'New ROW
         RowObs = Me._TableAcabadosGenerales.AddRow()
@@ -523,11 +520,11 @@ Public Class InvoiceSample
         'Cell As a new Paragraph
         RowObs.Cells(0).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(0).AddParagraph("Preforación")
-        RowObs.Cells(1).AddParagraph(perfPuerta)
+        RowObs.Cells(1).AddParagraph(perforacion)
         '=========================================================================
         RowObs.Cells(3).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(3).AddParagraph("Tirador")
-        RowObs.Cells(4).AddParagraph(perfCajon + " " + perfTirador)
+        RowObs.Cells(4).AddParagraph(tirador + " " + tiradorName)
         '=========================================================================
 
         'New ROW
@@ -535,11 +532,11 @@ Public Class InvoiceSample
 
         RowObs.Cells(0).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(0).AddParagraph("Color de carcasa")
-        RowObs.Cells(1).AddParagraph(difColorCarc + " " + difColorCarcName)
+        RowObs.Cells(1).AddParagraph(carcasa + " " + carcasaName)
         '=========================================================================
         RowObs.Cells(3).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(3).AddParagraph("Zócalo")
-        RowObs.Cells(4).AddParagraph(pulManillas + " " + pulManillasName)
+        RowObs.Cells(4).AddParagraph(zocalo + " " + zocaloName)
         '=========================================================================
 
         'New ROW
@@ -548,11 +545,11 @@ Public Class InvoiceSample
         'Cell As a new Paragraph
         RowObs.Cells(0).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(0).AddParagraph("Encimera")
-        RowObs.Cells(1).AddParagraph(difColorLinea + " " + difColorLineaName)
+        RowObs.Cells(1).AddParagraph(encimera + " " + encimeraName)
         '=========================================================================
         RowObs.Cells(3).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(3).AddParagraph("Encimera Cantos")
-        RowObs.Cells(4).AddParagraph(estImp + " " + estImpName)
+        RowObs.Cells(4).AddParagraph(encimeraCantos + " " + encimeraCantosName)
         '=========================================================================
 
         'New ROW
@@ -561,7 +558,7 @@ Public Class InvoiceSample
         'Cell As a new Paragraph
         RowObs.Cells(0).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(0).AddParagraph("Cornisa")
-        RowObs.Cells(1).AddParagraph(estTelescopica + " " + estTelescopicaName)
+        RowObs.Cells(1).AddParagraph(cornisa + " " + cornisaName)
         '=========================================================================
         RowObs.Cells(3).Format.Alignment = ParagraphAlignment.Left
         RowObs.Cells(3).AddParagraph("Cristal")
@@ -772,7 +769,7 @@ Public Class InvoiceSample
                     SubItemNav = SubItemNodeIterator.Current
 
                     'Filling item DO object 
-                    ItemDOTemp.ItemDOFromXml(XMLDoc, SubItemNav, colorcarr, "ped")
+                    ItemDOTemp.ItemDOFromXml(XMLDoc, SubItemNav, codigoFrente, "ped")
 
                     'Create a new row for a new subitem
                     RowDetail = Me._Table.AddRow()
