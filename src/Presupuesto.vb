@@ -507,16 +507,15 @@ Public Class Presupuesto
 
         row.Cells(4).AddParagraph(lPriceColumn_model)
 
-        Dim lc24 As String = ""
-        Dim lc25 As String = ""
-        Dim lc24_color As String = ""
-        Dim lc25_color As String = ""
+        Dim tirador As String = ""
+        Dim perforacion As String = ""
+        Dim tiradorName As String = ""
 
         Dim nodeset As XPathNodeIterator
         Dim pitem As XPathNavigator = Nothing
 
-        ' For type 5 details, the first match fills lc24/lc24_color and every later match
-        ' overwrites lc25/lc25_color. With a single match the "Tirador" cell has no value to show.
+        ' For type 5 details, the first match fills perforacion and every later match overwrites
+        ' tirador/tiradorName. With a single match the "Tirador" cell has no value to show.
         ' With three or more matches, only the last one is kept.
         nodeset = xmlDocument.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0']/Detail[@Type='5']")
         Dim pitem2 As XPathNavigator = Nothing
@@ -524,41 +523,39 @@ Public Class Presupuesto
         While nodeset.MoveNext
             pitem2 = nodeset.Current
             If contador2 = 0 Then
-                lc24 = xmlDocument.GetValue(pitem2, "Code")
-                lc24_color = xmlDocument.GetValue(pitem2, "Name")
+                perforacion = xmlDocument.GetValue(pitem2, "Name")
             Else
-                lc25 = xmlDocument.GetValue(pitem2, "Code")
-                lc25_color = xmlDocument.GetValue(pitem2, "Name")
+                tirador = xmlDocument.GetValue(pitem2, "Code")
+                tiradorName = xmlDocument.GetValue(pitem2, "Name")
             End If
             contador2 = contador2 + 1
 
         End While
 
-        Dim c24 As String = ""
-        Dim c25 As String = ""
-        Dim c23 As String = ""
-        Dim c26 As String = ""
-        Dim c27 As String = ""
-        Dim c28 As String = ""
-        Dim c29 As String = ""
-        Dim c30 As String = ""
-        Dim c31 As String = ""
-        Dim c32 As String = ""
-        Dim c33 As String = ""
-        Dim c34 As String = ""
-        Dim c35 As String = ""
-        Dim c36 As String = ""
-        Dim c37 As String = ""
-        Dim c38 As String = ""
-        Dim c39 As String = ""
-        Dim c40 As String = ""
-        Dim c41 As String = ""
-        Dim c42 As String = ""
+        Dim cornisaName As String = ""
+        Dim tapaluz As String = ""
+        Dim cornisa As String = ""
+        Dim frente As String = ""
+        Dim frenteName As String = ""
+        Dim carcasa As String = ""
+        Dim carcasaName As String = ""
+        Dim cristal As String = ""
+        Dim cristalName As String = ""
+        Dim casco As String = ""
+        Dim cascoName As String = ""
+        Dim alturaZocalo As String = ""
+        Dim encimera As String = ""
+        Dim encimeraName As String = ""
+        Dim encimeraCantos As String = ""
+        Dim encimeraCantosName As String = ""
+        Dim zocalo As String = ""
+        Dim zocaloName As String = ""
+        Dim tapaluzName As String = ""
 
         ' This loop reads only the heading whose Name equals the scene model. Type 5 is skipped
         ' because the loop above already reads it. A later detail of the same type overwrites an
-        ' earlier one. The c24/c25 here are separate from lc24/lc25. The query compares with
-        ' pheading's own Name, so a quote in it cannot break the query.
+        ' earlier one. The query compares with pheading's own Name, so a quote in it cannot break
+        ' the query.
         nodeset = xmlDocument.Navigator.Select("/Scene/Headings/Heading[@TopicCode='0' and @Name=(/Scene/Headings/Heading/Model)[1]/@Name]/Detail")
 
         While nodeset.MoveNext
@@ -567,37 +564,36 @@ Public Class Presupuesto
             Select Case pitem.GetAttribute("Type", "")
 
                 Case "26"
-                    c26 = xmlDocument.GetValue(pitem, "Code")
-                    c27 = xmlDocument.GetValue(pitem, "Name")
+                    frente = xmlDocument.GetValue(pitem, "Code")
+                    frenteName = xmlDocument.GetValue(pitem, "Name")
                 Case "3"
-                    c28 = xmlDocument.GetValue(pitem, "Code")
-                    c29 = xmlDocument.GetValue(pitem, "Name")
+                    carcasa = xmlDocument.GetValue(pitem, "Code")
+                    carcasaName = xmlDocument.GetValue(pitem, "Name")
                 Case "30"
-                    c30 = xmlDocument.GetValue(pitem, "Code")
-                    c31 = xmlDocument.GetValue(pitem, "Name")
+                    cristal = xmlDocument.GetValue(pitem, "Code")
+                    cristalName = xmlDocument.GetValue(pitem, "Name")
                 Case "5"
                 Case "7"
-                    c34 = xmlDocument.GetValue(pitem, "Code")
-                    c35 = xmlDocument.GetValue(pitem, "Name")
+                    alturaZocalo = xmlDocument.GetValue(pitem, "Name")
                 Case "8"
-                    c36 = xmlDocument.GetValue(pitem, "Code")
-                    c37 = xmlDocument.GetValue(pitem, "Name")
+                    encimera = xmlDocument.GetValue(pitem, "Code")
+                    encimeraName = xmlDocument.GetValue(pitem, "Name")
                 Case "9"
-                    c38 = xmlDocument.GetValue(pitem, "Code")
-                    c39 = xmlDocument.GetValue(pitem, "Name")
+                    encimeraCantos = xmlDocument.GetValue(pitem, "Code")
+                    encimeraCantosName = xmlDocument.GetValue(pitem, "Name")
                 Case "10"
-                    c40 = xmlDocument.GetValue(pitem, "Code")
-                    c41 = xmlDocument.GetValue(pitem, "Name")
+                    zocalo = xmlDocument.GetValue(pitem, "Code")
+                    zocaloName = xmlDocument.GetValue(pitem, "Name")
                 Case "11"
-                    c23 = xmlDocument.GetValue(pitem, "Code")
-                    c24 = xmlDocument.GetValue(pitem, "Name")
+                    cornisa = xmlDocument.GetValue(pitem, "Code")
+                    cornisaName = xmlDocument.GetValue(pitem, "Name")
                 Case "12"
-                    c25 = xmlDocument.GetValue(pitem, "Code")
-                    c42 = xmlDocument.GetValue(pitem, "Name")
+                    tapaluz = xmlDocument.GetValue(pitem, "Code")
+                    tapaluzName = xmlDocument.GetValue(pitem, "Name")
 
                 Case "16"
-                    c32 = xmlDocument.GetValue(pitem, "Code")
-                    c33 = xmlDocument.GetValue(pitem, "Name")
+                    casco = xmlDocument.GetValue(pitem, "Code")
+                    cascoName = xmlDocument.GetValue(pitem, "Name")
             End Select
 
         End While
@@ -606,31 +602,31 @@ Public Class Presupuesto
         ' Unlike the loop above, this takes the first type 26 detail from any heading, whatever
         ' its model. lCodeFrente is passed to every sub item below.
         Dim pitem_frente As XPathNavigator = xmlDocument.SelectItem("/Scene/Headings/Heading/Detail[@Type='26']")
-        Dim pitem_altura As XPathNavigator = xmlDocument.SelectItem("/Scene/Headings/Heading/Detail[@Type='3']")
+        Dim pitem_carcasa As XPathNavigator = xmlDocument.SelectItem("/Scene/Headings/Heading/Detail[@Type='3']")
         Dim lCodeFrente As String = xmlDocument.GetValue(pitem_frente, "Code")
-        Dim lCodeAlatura As String = xmlDocument.GetValue(pitem_altura, "Code")
+        Dim lCodeCarcasa As String = xmlDocument.GetValue(pitem_carcasa, "Code")
 
         Dim row_ As Row
         row_ = _TableAcabadosGenerales.AddRow()
 
         row_.Cells(0).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(0).AddParagraph("Nº de Frente")
-        row_.Cells(1).AddParagraph(c26 & " " & c27)
+        row_.Cells(1).AddParagraph(frente & " " & frenteName)
 
         row_.Cells(3).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(3).AddParagraph("Altura de zócalo")
-        row_.Cells(4).AddParagraph(c35)
+        row_.Cells(4).AddParagraph(alturaZocalo)
 
         Dim row2 As Row
         row2 = _TableAcabadosGenerales.AddRow()
 
         row2.Cells(0).Format.Alignment = ParagraphAlignment.Left
         row2.Cells(0).AddParagraph("Preforación")
-        row2.Cells(1).AddParagraph(lc24_color)
+        row2.Cells(1).AddParagraph(perforacion)
 
         row2.Cells(3).Format.Alignment = ParagraphAlignment.Left
         row2.Cells(3).AddParagraph("Tirador")
-        row2.Cells(4).AddParagraph(lc25 & " " & lc25_color)
+        row2.Cells(4).AddParagraph(tirador & " " & tiradorName)
 
         Dim row1 As Row
 
@@ -638,40 +634,40 @@ Public Class Presupuesto
 
         row1.Cells(0).Format.Alignment = ParagraphAlignment.Left
         row1.Cells(0).AddParagraph("Color de carcasa")
-        row1.Cells(1).AddParagraph(c28 & " " & c29)
+        row1.Cells(1).AddParagraph(carcasa & " " & carcasaName)
         row1.Cells(3).Format.Alignment = ParagraphAlignment.Left
         row1.Cells(3).AddParagraph("Zócalo")
-        row1.Cells(4).AddParagraph(c40 & " " & c41)
+        row1.Cells(4).AddParagraph(zocalo & " " & zocaloName)
 
         row_ = _TableAcabadosGenerales.AddRow()
         row_.Cells(0).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(0).AddParagraph("Encimera")
-        row_.Cells(1).AddParagraph(c36 & " " & c37)
+        row_.Cells(1).AddParagraph(encimera & " " & encimeraName)
 
 
         row_.Cells(3).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(3).AddParagraph("Encimera Cantos")
-        row_.Cells(4).AddParagraph(c38 & " " & c39)
+        row_.Cells(4).AddParagraph(encimeraCantos & " " & encimeraCantosName)
 
         row_ = _TableAcabadosGenerales.AddRow()
         row_.Cells(0).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(0).AddParagraph("Cornisa")
-        row_.Cells(1).AddParagraph(c23 & " " & c24)
+        row_.Cells(1).AddParagraph(cornisa & " " & cornisaName)
 
 
         row_.Cells(3).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(3).AddParagraph("Cristal")
-        row_.Cells(4).AddParagraph(c30 & " " & c31)
+        row_.Cells(4).AddParagraph(cristal & " " & cristalName)
 
 
         row_ = _TableAcabadosGenerales.AddRow()
         row_.Cells(0).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(0).AddParagraph("Tapaluz")
-        row_.Cells(1).AddParagraph(c25 & " " & c42)
+        row_.Cells(1).AddParagraph(tapaluz & " " & tapaluzName)
 
         row_.Cells(3).Format.Alignment = ParagraphAlignment.Left
         row_.Cells(3).AddParagraph("Casco decorativo")
-        row_.Cells(4).AddParagraph(c32 & " " & c33)
+        row_.Cells(4).AddParagraph(casco & " " & cascoName)
 
 
         Dim totalMueblesBruto As Double = 0
