@@ -90,8 +90,8 @@ Public Class InvoiceSample
     Private Sub CreatePage()
         ' Each MigraDoc document needs at least one section.
 
-        Dim SecundSection As Section = Me._PdfDocument.AddSection()
-        Dim image As Shapes.Image = SecundSection.Headers.Primary.AddImage(GImagenLogo)
+        Dim section As Section = Me._PdfDocument.AddSection()
+        Dim image As Shapes.Image = section.Headers.Primary.AddImage(GImagenLogo)
         image.Height = "1.5cm"
         image.LockAspectRatio = True
         image.RelativeVertical = Shapes.RelativeVertical.Line
@@ -101,19 +101,19 @@ Public Class InvoiceSample
         image.WrapFormat.Style = Shapes.WrapStyle.Through
 
         ' The 3cm top margin matches the address frame's 3cm Top measured from the page edge.
-        SecundSection.PageSetup.TopMargin = New Unit(3, UnitType.Centimeter)
-        SecundSection.PageSetup.LeftMargin = New Unit(1, UnitType.Centimeter)
-        SecundSection.PageSetup.RightMargin = New Unit(1, UnitType.Centimeter)
-        SecundSection.PageSetup.BottomMargin = New Unit(2, UnitType.Centimeter)
+        section.PageSetup.TopMargin = New Unit(3, UnitType.Centimeter)
+        section.PageSetup.LeftMargin = New Unit(1, UnitType.Centimeter)
+        section.PageSetup.RightMargin = New Unit(1, UnitType.Centimeter)
+        section.PageSetup.BottomMargin = New Unit(2, UnitType.Centimeter)
 
-        Me._HeaderFrame = SecundSection.Headers.Primary.AddTextFrame()
+        Me._HeaderFrame = section.Headers.Primary.AddTextFrame()
         Me._HeaderFrame.Height = "3.5cm"
         Me._HeaderFrame.Width = "7cm"
         Me._HeaderFrame.Top = Shapes.ShapePosition.Top
         Me._HeaderFrame.Left = Shapes.ShapePosition.Left
 
         ' Create footer
-        Dim Paragraph As Paragraph = SecundSection.Footers.Primary.AddParagraph
+        Dim Paragraph As Paragraph = section.Footers.Primary.AddParagraph
         Paragraph.AddText("Página ")
         Paragraph.AddPageField()
         Paragraph.AddText(" de ")
@@ -122,7 +122,7 @@ Public Class InvoiceSample
         Paragraph.Format.Alignment = ParagraphAlignment.Center
 
         ' Create the text frame for the address
-        Me._AddressFrame = SecundSection.AddTextFrame()
+        Me._AddressFrame = section.AddTextFrame()
         Me._AddressFrame.Height = "3.0cm"
         Me._AddressFrame.Width = "6.0cm"
         Me._AddressFrame.Left = Shapes.ShapePosition.Left
@@ -131,7 +131,7 @@ Public Class InvoiceSample
         Me._AddressFrame.RelativeVertical = Shapes.RelativeVertical.Page
 
         ' Put Diseño
-        Dim myParagraph As Paragraph = SecundSection.AddParagraph
+        Dim myParagraph As Paragraph = section.AddParagraph
         ' The 3cm space is the height of the address frame, which starts at the top margin, so the
         ' title begins below the address.
         myParagraph.Format.SpaceBefore = "3cm"
@@ -142,7 +142,7 @@ Public Class InvoiceSample
         myParagraph.Format.SpaceAfter = "1cm"
 
         Dim pic As Shapes.Image
-        pic = SecundSection.AddParagraph.AddImage(GImagenFromScene)
+        pic = section.AddParagraph.AddImage(GImagenFromScene)
 
         pic.Width = "18cm"
         pic.RelativeVertical = Shapes.RelativeVertical.Line
@@ -151,13 +151,13 @@ Public Class InvoiceSample
         pic.Left = Shapes.ShapePosition.Center
 
         'Page Break y Section nueva
-        SecundSection = Me._PdfDocument.AddSection()
-        SecundSection.AddPageBreak()
+        section = Me._PdfDocument.AddSection()
+        section.AddPageBreak()
         ' ... end of page break
         ''=======================================
 
         'Put Title Pedido 
-        Dim Paragraph2 As Paragraph = SecundSection.AddParagraph
+        Dim Paragraph2 As Paragraph = section.AddParagraph
 
         Paragraph2.Format.SpaceBefore = "1cm"
         Paragraph2.Style = "Reference"
@@ -171,7 +171,7 @@ Public Class InvoiceSample
         Paragraph2.AddDateField("dd.MM.yyyy")
 
         'Create the table for Acabados
-        Me._TableAcabadosGenerales = SecundSection.AddTable()
+        Me._TableAcabadosGenerales = section.AddTable()
         Me._TableAcabadosGenerales.Style = "Table"
         Me._TableAcabadosGenerales.AddColumn("3cm").Format.Alignment = ParagraphAlignment.Left
         ' These 19cm in five columns form two label-and-value pairs. The 1cm column 2 is never
@@ -182,9 +182,9 @@ Public Class InvoiceSample
         Me._TableAcabadosGenerales.AddColumn("6cm").Format.Alignment = ParagraphAlignment.Left
 
 
-        SecundSection.AddParagraph.Format.SpaceBefore = "0.2cm"
+        section.AddParagraph.Format.SpaceBefore = "0.2cm"
         'Create the table for Articulos
-        Me._Table = SecundSection.AddTable()
+        Me._Table = section.AddTable()
         Me._Table.Style = "Table"
         Me._Table.Borders.Color = TableBorder
         Me._Table.Borders.Width = 0.25
@@ -237,7 +237,7 @@ Public Class InvoiceSample
 
 
         'Table for SubTotals
-        Me._TableTotal = SecundSection.AddTable()
+        Me._TableTotal = section.AddTable()
         Me._TableTotal.Style = "Table"
         Me._TableTotal.Borders.Color = TableBorder
         Me._TableTotal.Borders.Width = 0.25
@@ -313,8 +313,8 @@ Public Class InvoiceSample
 
         Dim company As String
         company = SetupDocument.GetValue(SiteNav, "Company")
-        Dim IVA As String
-        IVA = SetupDocument.GetValue(SiteNav, "IntracommunityVATNumber")
+        Dim CIF As String
+        CIF = SetupDocument.GetValue(SiteNav, "IntracommunityVATNumber")
         Dim street As String
         street = SetupDocument.GetValue(SiteNav, "Address/Address1")
         Dim street2 As String
@@ -360,7 +360,7 @@ Public Class InvoiceSample
         para.AddLineBreak()
         para.AddText(email)
         para.AddLineBreak()
-        para.AddText(IVA)
+        para.AddText(CIF)
 
         '=================================================================================
 
@@ -658,7 +658,7 @@ Public Class InvoiceSample
                 'Verificamos si el articulo tiene hermanos en la zona de modelo incluidos
                 Dim NavZM As Xml.XPath.XPathNavigator
                 Dim mcode As String = ""
-                Dim mind As String = ""
+                Dim mpricecolumn As String = ""
                 Dim mname As String = ""
                 ' The model is looked up by ItemId in any heading, not only the article heading. A
                 ' "Programa" line is appended only when its code differs from the heading model
@@ -667,11 +667,11 @@ Public Class InvoiceSample
                 If Not NavZM Is Nothing Then
 
                     mcode = NavZM.GetAttribute("Code", "")
-                    mind = NavZM.GetAttribute("PriceColumn", "")
+                    mpricecolumn = NavZM.GetAttribute("PriceColumn", "")
                     mname = NavZM.GetAttribute("Name", "")
                     ' Filtrar articulos en funcion del modelo
                     If mcode.CompareTo(modelCode) <> 0 Then
-                        textDescription = textDescription & vbNewLine & "Programa: " & mcode & " " & mname & " (" & mind & ")"
+                        textDescription = textDescription & vbNewLine & "Programa: " & mcode & " " & mname & " (" & mpricecolumn & ")"
 
                     End If
                 End If
@@ -700,8 +700,8 @@ Public Class InvoiceSample
                 table_id = 0.0  'No se sabe
 
                 'Punto
-                Dim tdpA As String
-                tdpA = XMLDoc.GetValue(ItemNav, "Dx")
+                Dim anchura As String
+                anchura = XMLDoc.GetValue(ItemNav, "Dx")
 
                 'Create Row for a item
                 RowDetail = Me._Table.AddRow()
@@ -730,7 +730,7 @@ Public Class InvoiceSample
 
                 'Cells(x) anchura
                 RowDetail.Cells(5).Format.Alignment = ParagraphAlignment.Left
-                RowDetail.Cells(5).AddParagraph(tdpA)
+                RowDetail.Cells(5).AddParagraph(anchura)
 
                 'Cells(x) descripcion
                 RowDetail.Cells(6).Format.Alignment = ParagraphAlignment.Left
@@ -863,8 +863,8 @@ Public Class InvoiceSample
                 itemd_cant_acc = XMLDoc.GetValueAsDouble(ItemNav, "Quantity")
                 Purchase_price = XMLDoc.GetValueAsDouble(ItemNav, "PurchasePrice")
                 'Punto
-                Dim tdpA As String
-                tdpA = XMLDoc.GetValue(ItemNav, "Dx")
+                Dim anchura As String
+                anchura = XMLDoc.GetValue(ItemNav, "Dx")
                 ' Before the first accessory from this supplier, a borderless spacer row and an
                 ' "ACCESORIOS" title row are added. With no matching accessory neither these rows
                 ' nor the total row appear.
@@ -907,7 +907,7 @@ Public Class InvoiceSample
                 RowDetail.Cells(4).AddParagraph("")
                 '+ Cells(x) anchura
                 RowDetail.Cells(5).Format.Alignment = ParagraphAlignment.Left
-                RowDetail.Cells(5).AddParagraph(tdpA)
+                RowDetail.Cells(5).AddParagraph(anchura)
                 '+ Cells(x) descripcion
                 RowDetail.Cells(6).Format.Alignment = ParagraphAlignment.Left
                 RowDetail.Cells(6).AddParagraph(textDescription)
@@ -975,8 +975,8 @@ Public Class InvoiceSample
                 Dim itemd_pc As Double = XMLDoc.GetValueAsDouble(ItemNav, "PurchasePrice")
 
                 'Punto
-                Dim tdpA As String
-                tdpA = XMLDoc.GetValue(ItemNav, "Dx")
+                Dim anchura As String
+                anchura = XMLDoc.GetValue(ItemNav, "Dx")
 
                 ' This is the same one-time spacer and title pattern as for accessories. countItem
                 ' keeps running, so positions continue from the accessories.
@@ -1019,7 +1019,7 @@ Public Class InvoiceSample
 
                 'Cells(x) anchura
                 RowDetail.Cells(5).Format.Alignment = ParagraphAlignment.Left
-                RowDetail.Cells(5).AddParagraph(tdpA)
+                RowDetail.Cells(5).AddParagraph(anchura)
 
                 'Cells(x) descripcion
                 RowDetail.Cells(6).Format.Alignment = ParagraphAlignment.Left
