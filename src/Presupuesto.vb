@@ -671,7 +671,7 @@ Public Class Presupuesto
 
 
         Dim totalMueblesBruto As Double = 0
-        Dim totalAccBruto As Double = 0
+        Dim totalDto As Double = 0
         Dim totalDtoAcc As Double = 0
         Dim totalDtoElec As Double = 0
 
@@ -744,7 +744,6 @@ Public Class Presupuesto
 
                 Dim lquantity As Double = xmlDocument.GetValueAsDouble(items, "Quantity")
                 Dim lPurchasePrice As Double = PrecioItemMueble(xmlDocument.GetValueAsDouble(items, "PurchasePrice"))
-                Dim lsuratotal As Double = 0
                 Dim ldimension As String = xmlDocument.GetValue(items, "Dx")
 
                 row = _Table.AddRow
@@ -786,16 +785,16 @@ Public Class Presupuesto
                 p_option.MoveNext()
                 Dim subitem As XPathNavigator = p_option.Current
                 p_option = subitem.SelectChildren("SubItem", "")
-                Dim itemtodo As New ItemDO
+                Dim itemDOTemp As New ItemDO
 
                 While p_option.MoveNext
                     subitem = p_option.Current
-                    itemtodo.ItemDOFromXml(xmlDocument, subitem, lCodeFrente, "pre")
+                    itemDOTemp.ItemDOFromXml(xmlDocument, subitem, lCodeFrente, "pre")
                     Dim rowsub As Row
                     rowsub = _Table.AddRow()
                     ' totalMueblesBruto is handed to RowFromItemDO before this item's own amount
                     ' is added on the next lines.
-                    itemtodo.RowFromItemDO(rowsub, TableGray, linea, totalMueblesBruto)
+                    itemDOTemp.RowFromItemDO(rowsub, TableGray, linea, totalMueblesBruto)
                 End While
                 ' The cabinet total excludes accessories and appliances, which are added up in
                 ' column 9.
@@ -861,18 +860,18 @@ Public Class Presupuesto
                 ' The spacer row and the "ACCESORIOS" heading are inserted only before the first
                 ' matching accessory.
                 If lineaacc = 1 Then
-                    Dim rowm As Row
-                    rowm = _Table.AddRow
-                    rowm.TopPadding = 1.5
-                    rowm.Borders.Visible = False
+                    Dim row_espacio As Row
+                    row_espacio = _Table.AddRow
+                    row_espacio.TopPadding = 1.5
+                    row_espacio.Borders.Visible = False
 
-                    Dim row_blanco As Row
-                    row_blanco = _Table.AddRow
-                    row_blanco.TopPadding = 1.5
-                    row_blanco.Cells(0).Format.Alignment = ParagraphAlignment.Left
-                    row_blanco.Cells(0).AddParagraph("ACCESORIOS")
-                    row_blanco.Borders.Visible = False
-                    row_blanco.Cells(0).Format.Font.Bold = True
+                    Dim row_titulo As Row
+                    row_titulo = _Table.AddRow
+                    row_titulo.TopPadding = 1.5
+                    row_titulo.Cells(0).Format.Alignment = ParagraphAlignment.Left
+                    row_titulo.Cells(0).AddParagraph("ACCESORIOS")
+                    row_titulo.Borders.Visible = False
+                    row_titulo.Cells(0).Format.Font.Bold = True
                 End If
                 row = _Table.AddRow
 
@@ -907,7 +906,7 @@ Public Class Presupuesto
                 row.Cells(9).Format.Alignment = ParagraphAlignment.Right
                 row.Cells(9).AddParagraph(importeitem.ToString("0.00"))
                 'total
-                totalAccBruto = totalAccBruto + importeitem
+                totalDto = totalDto + importeitem
                 ' Each amount goes into the combined column 9 total and also into this section's
                 ' own total.
                 totalDtoAcc = totalDtoAcc + importeitem
@@ -952,17 +951,17 @@ Public Class Presupuesto
                 Dim ldimension As String = xmlDocument.GetValue(items, "Dx")
 
                 If lineaelect = 1 Then
-                    Dim rowm As Row
-                    rowm = _Table.AddRow
-                    rowm.TopPadding = 1.5
-                    rowm.Borders.Visible = False
-                    Dim row_blanco As Row
-                    row_blanco = _Table.AddRow
-                    row_blanco.TopPadding = 1.5
-                    row_blanco.Cells(0).Format.Alignment = ParagraphAlignment.Left
-                    row_blanco.Cells(0).AddParagraph("ELECTRODOMESTICOS")
-                    row_blanco.Borders.Visible = False
-                    row_blanco.Cells(0).Format.Font.Bold = True
+                    Dim row_espacio As Row
+                    row_espacio = _Table.AddRow
+                    row_espacio.TopPadding = 1.5
+                    row_espacio.Borders.Visible = False
+                    Dim row_titulo As Row
+                    row_titulo = _Table.AddRow
+                    row_titulo.TopPadding = 1.5
+                    row_titulo.Cells(0).Format.Alignment = ParagraphAlignment.Left
+                    row_titulo.Cells(0).AddParagraph("ELECTRODOMESTICOS")
+                    row_titulo.Borders.Visible = False
+                    row_titulo.Cells(0).Format.Font.Bold = True
                 End If
 
                 row = _Table.AddRow
@@ -996,7 +995,7 @@ Public Class Presupuesto
                 row.Cells(9).Format.Alignment = ParagraphAlignment.Right
                 row.Cells(9).AddParagraph(importeitem.ToString("0.00"))
                 'total
-                totalAccBruto = totalAccBruto + importeitem
+                totalDto = totalDto + importeitem
                 totalDtoElec = totalDtoElec + importeitem
 
 
@@ -1028,17 +1027,17 @@ Public Class Presupuesto
         row_.Cells(0).MergeRight = 7
         row_.Cells(8).AddParagraph(totalMueblesBruto.ToString("0.00") & " " & "€")
         ' Column 8 holds only cabinets, and column 9 holds accessories plus appliances.
-        row_.Cells(9).AddParagraph(totalAccBruto.ToString("0.00") & " " & "€")
+        row_.Cells(9).AddParagraph(totalDto.ToString("0.00") & " " & "€")
 
         'iva
         Dim lIVA = GIVA / 100
         ' GIVA is a percentage. For example, 21 gives 0.21, so cabinets of 1000.00 carry 210.00 of
         ' IVA and come to 1210.00.
         Dim ImporteIvaBruto As Double = totalMueblesBruto * lIVA
-        Dim ImporteIvaDto As Double = totalAccBruto * lIVA
+        Dim ImporteIvaDto As Double = totalDto * lIVA
 
         Dim subTotalIvABruto As Double = totalMueblesBruto + ImporteIvaBruto
-        Dim subTotalIvAdto As Double = totalAccBruto + ImporteIvaDto
+        Dim subTotalIvAdto As Double = totalDto + ImporteIvaDto
 
         ' This adds both columns with IVA. For example, 1210.00 plus 605.00 gives a TOTAL
         ' MOBILIARIO of 1815.00.
