@@ -165,7 +165,7 @@ Public Class frmMain
             ' Computed before any file changes. The default logopdf.jpg and a file that already
             ' has the chosen name are never removed. The full path compares the chosen file with
             ' its place in the executable folder whatever separator ExecutablePath() ends with.
-            Dim deleteActualFile As Boolean = fileFromIni <> "logopdf.jpg" And ofd.FileName <> Path.GetFullPath(ExecutablePath() & parFileName) And fileFromIni <> parFileName
+            Dim deleteActualFile As Boolean = fileFromIni <> FILE_NAME_DEFAULT_LOGO And ofd.FileName <> Path.GetFullPath(ExecutablePath() & parFileName) And fileFromIni <> parFileName
             If overwrite Then
                 If existParFileName And ofd.FileName <> Path.GetFullPath(ExecutablePath() & parFileName) Then
                     ' File.Copy without the overwrite flag throws if the destination exists, so
