@@ -47,7 +47,7 @@ Module GlobalesVariables
 
     Public Const RUTA_ORDERS As String = "Orders"
     Public Const FILE_NAME_DEFAULT_LOGO As String = "logopdf.jpg"
-    Public Const MODELS_FOR_DISCOCUNT As String = "SPEED,LASER,RIO,RIVA,STRUCTURA,TOUCH,FLASH,GLOSS,PRIMO,XENO,FOCUS"
+    Public Const MODELS_FOR_DISCOUNT As String = "SPEED,LASER,RIO,RIVA,STRUCTURA,TOUCH,FLASH,GLOSS,PRIMO,XENO,FOCUS"
     Public Const DISCOUNT_PLAN As Double = 0.215
     Public Const DISCOUNT_BRUTO As Double = 0.43
     Public Const DISCOUNT_FOR_MODELS As Double = 0.1
