@@ -609,7 +609,6 @@ Public Class InvoiceSample
         'Datos de Items
         Dim itemd_cant As Double = 0.0
         Dim Purchase_price As Double = 0.0
-        Dim table_id As Double = 0.0
         Dim ItemId As String
         Dim textDescription As String
         Dim SubItemNav As Xml.XPath.XPathNavigator
@@ -697,7 +696,6 @@ Public Class InvoiceSample
                 'Calculo Neto y Bruto por Articulo
                 itemd_cant = XMLDoc.GetValueAsDouble(ItemNav, "Quantity")
                 Purchase_price = XMLDoc.GetValueAsDouble(ItemNav, "PurchasePrice")
-                table_id = 0.0  'No se sabe
 
                 'Punto
                 Dim anchura As String
