@@ -79,7 +79,7 @@ Public Class frmMain
         Catch ex As Exception
             ' The third MsgBox argument is the title, so the exception text appears in the title
             ' bar.
-            MsgBox("Error al guardar la configuración", vbCritical, ex.Message.ToString)
+            MsgBox("Error al guardar la configuración", vbCritical, ex.Message)
         End Try
     End Sub
 
